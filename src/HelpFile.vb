@@ -1,0 +1,37 @@
+#Region " Option Statements "
+
+Option Explicit On
+Option Strict On
+
+#End Region
+
+Public Class HelpFile
+
+    Public shared Sub GetHelp(ByVal ctrlParent As System.Windows.Forms.Control, ByVal topic As String, ByVal helpname As String, ByVal key As String)
+
+        Dim cps As String
+        cps = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonProgramFiles)
+        Dim fld As String
+        fld = System.IO.Path.Combine(cps, "ElviRa Shared\\" & "Help\\")
+
+        ' F1 and mniHelp force elvira.chm and F2 forces helpfile.chm; any other key keeps the
+        ' helpname passed in.
+        Select Case key
+            Case "F1", "mniHelp"
+                helpname = "elvira"
+            Case "F2"
+                helpname = "helpfile"
+        End Select
+
+        Dim Str As String 
+        Str = fld & helpname & ".chm"
+
+        Dim excp As Exception
+        ' Any exception from ShowHelp is discarded, so the caller never sees an error.
+        Try
+            System.Windows.Forms.Help.ShowHelp(ctrlParent, Str, System.Windows.Forms.HelpNavigator.TopicId, topic)
+        Catch excp
+        End Try
+    End Sub
+
+End Class
