@@ -52,11 +52,18 @@ Public Class MainForm
                 End If
             End If
 
+            ' ConfigurationManager.AppSettings is read-only under Mono, so the settings are written to the
+            ' configuration file and the section is read again.
+            Dim config As System.Configuration.Configuration = System.Configuration.ConfigurationManager.OpenExeConfiguration(System.Configuration.ConfigurationUserLevel.None)
             If loadFavIcon Then
-                System.Configuration.ConfigurationManager.AppSettings.[Set]("ApplicationIcon", System.IO.Path.Combine(stylePath, "favicon.ico"))
+                config.AppSettings.Settings.Remove("ApplicationIcon")
+                config.AppSettings.Settings.Add("ApplicationIcon", System.IO.Path.Combine(stylePath, "favicon.ico"))
             End If
 
-            System.Configuration.ConfigurationManager.AppSettings.[Set]("BranchLogo", System.IO.Path.Combine(stylePath, "masterlogo.jpg"))
+            config.AppSettings.Settings.Remove("BranchLogo")
+            config.AppSettings.Settings.Add("BranchLogo", System.IO.Path.Combine(stylePath, "masterlogo.jpg"))
+            config.Save()
+            System.Configuration.ConfigurationManager.RefreshSection("appSettings")
         End If
 
 
