@@ -432,6 +432,14 @@ Public Class MainForm
         Dim loginFailReason As Integer = 0
         Try
             connection = DbArchive.Connect(serverName, serverPort)
+            ' Without DbLogin the user logs on to the archive in LoginForm, which sets logonSID.
+            If Not UseDbLogin() Then
+                If LoginForm.ShowDialog() = DialogResult.OK Then
+                    UpdateAddButtonStatus()
+                    LoadFromServer()
+                End If
+                Exit Sub
+            End If
             dbLoginSID = m_dblilogon.GetSID
 
 

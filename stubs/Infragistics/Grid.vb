@@ -427,9 +427,10 @@ Namespace Infragistics.Win.UltraWinGrid
             If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then RaiseEvent ClickCell(Me, New ClickCellEventArgs(CellOf(e.RowIndex, e.ColumnIndex)))
         End Sub
 
-        Protected Overrides Sub OnCurrentCellDirtyStateChanged(ByVal e As EventArgs)
-            MyBase.OnCurrentCellDirtyStateChanged(e)
-            If IsCurrentCellDirty Then RaiseEvent CellChange(Me, New CellEventArgs(CellOf(CurrentCell.RowIndex, CurrentCell.ColumnIndex)))
+        ''' <summary>A check box ticked or unticked is a cell that starts to change.</summary>
+        Protected Overrides Sub OnCellContentClick(ByVal e As DataGridViewCellEventArgs)
+            MyBase.OnCellContentClick(e)
+            If e.RowIndex >= 0 AndAlso TypeOf CurrentCell Is DataGridViewCheckBoxCell AndAlso Not CurrentCell.ReadOnly Then RaiseEvent CellChange(Me, New CellEventArgs(CellOf(e.RowIndex, e.ColumnIndex)))
         End Sub
 
         ''' <summary>AfterCellUpdate comes once the grid has finished the commit, so that its handler may
@@ -440,6 +441,11 @@ Namespace Infragistics.Win.UltraWinGrid
             Dim cell As UltraGridCell = CellOf(e.RowIndex, e.ColumnIndex)
             BeginInvoke(New MethodInvoker(Sub() RaiseEvent AfterCellUpdate(Me, New CellEventArgs(cell))))
         End Sub
+
+        ''' <summary>A key that a KeyDown handler has handled is not handled again.</summary>
+        Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
+            Return e.Handled OrElse MyBase.ProcessDataGridViewKey(e)
+        End Function
 
         Protected Overrides Sub OnSorted(ByVal e As EventArgs)
             MyBase.OnSorted(e)
