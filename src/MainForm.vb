@@ -52,18 +52,17 @@ Public Class MainForm
                 End If
             End If
 
-            ' ConfigurationManager.AppSettings is read-only under Mono, so the settings are written to the
-            ' configuration file and the section is read again.
-            Dim config As System.Configuration.Configuration = System.Configuration.ConfigurationManager.OpenExeConfiguration(System.Configuration.ConfigurationUserLevel.None)
+            ' Under Mono ConfigurationManager.AppSettings is a read-only copy of the configuration the
+            ' application has loaded, so the settings are set in that configuration itself.
+            Dim configSystem As Object = GetType(System.Configuration.ConfigurationManager).GetProperty("ConfigurationSystem", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing, Nothing)
+            Dim appSettings As System.Configuration.KeyValueConfigurationCollection = CType(configSystem.GetType().GetProperty("Configuration", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(configSystem, Nothing), System.Configuration.Configuration).AppSettings.Settings
             If loadFavIcon Then
-                config.AppSettings.Settings.Remove("ApplicationIcon")
-                config.AppSettings.Settings.Add("ApplicationIcon", System.IO.Path.Combine(stylePath, "favicon.ico"))
+                appSettings.Remove("ApplicationIcon")
+                appSettings.Add("ApplicationIcon", System.IO.Path.Combine(stylePath, "favicon.ico"))
             End If
 
-            config.AppSettings.Settings.Remove("BranchLogo")
-            config.AppSettings.Settings.Add("BranchLogo", System.IO.Path.Combine(stylePath, "masterlogo.jpg"))
-            config.Save()
-            System.Configuration.ConfigurationManager.RefreshSection("appSettings")
+            appSettings.Remove("BranchLogo")
+            appSettings.Add("BranchLogo", System.IO.Path.Combine(stylePath, "masterlogo.jpg"))
         End If
 
 
@@ -866,7 +865,9 @@ Public Class MainForm
     End Sub
 
     Protected Overrides Sub LoadFormState()
-        ' With no saved values the window opens at 300, 228 with size 799 by 546.
+        ' With no saved values the window opens at 300, 228 with size 799 by 546. Mono centres a
+        ' CenterScreen form after Load, away from the place read here, so the place is set manually.
+        Me.StartPosition = FormStartPosition.Manual
         Me.Left = SyriRia.RegEdit.GetSetting("HKEY_CURRENT_USER\Software\ElviRa\BLOBTypeManager\MainForm", "Left", 300)
         Me.Top = SyriRia.RegEdit.GetSetting("HKEY_CURRENT_USER\Software\ElviRa\BLOBTypeManager\MainForm", "Top", 228)
         Me.Height = SyriRia.RegEdit.GetSetting("HKEY_CURRENT_USER\Software\ElviRa\BLOBTypeManager\MainForm", "Height", 546)
