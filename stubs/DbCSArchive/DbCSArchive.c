@@ -115,7 +115,7 @@ static int writeTable(const Connection *c, const BlobType *types, int count, cha
     tablePath(c, path, sizeof path);
     file = fopen(path, "w");
     if (file == NULL) {
-        snprintf(errBuf, ERR_SIZE, "Cannot write the type table %s", path);
+        snprintf(errBuf, ERR_SIZE, "Cannot write the type table %.900s", path);
         return -1;
     }
     fprintf(file, "# DbArchive replacement: BLOB MIME type table of server %s port %d\n", c->server, c->port);
