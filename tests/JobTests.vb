@@ -35,16 +35,18 @@ Public Class JobTests
     <Fact>
     Public Sub UpdateChangesTheClickedType()
         WithMain(Sub(main)
-                     ClickCell(main.BMSGrid, 1, "MimeType")
-                     Assert.Equal("tif", main.ExtensionTextBox.Text)
-                     Assert.Equal("&Update", main.AddButton.Text)
-                     PressKey(main.BMSGrid, Keys.Up)
+                     main.TmrMenu.PerformToolClick("menuShowHidden")
+                     ClickCell(main.BMSGrid, 0, "MimeType")
                      Assert.Equal("pdf", main.ExtensionTextBox.Text)
-                     main.MimeTextBox.Text = "application/x-pdf"
+                     Assert.Equal("&Update", main.AddButton.Text)
+                     PressKey(main.BMSGrid, Keys.Down)
+                     Assert.Equal("tif", main.ExtensionTextBox.Text)
+                     Assert.Equal(1, main.BMSGrid.ActiveRow.Index)
+                     main.MimeTextBox.Text = "image/x-tiff"
                      main.AddButton.PerformClick()
                      Pump()
-                     Assert.Contains("1 0 pdf application/x-pdf", Table(m_archive, ProductionPort))
-                     Assert.Equal({"application/x-pdf", "image/tiff"}, GridColumn(main, "MimeType"))
+                     Assert.Contains("2 0 tif image/x-tiff", Table(m_archive, ProductionPort))
+                     Assert.Equal({"application/pdf", "image/x-tiff", "application/msword"}, GridColumn(main, "MimeType"))
                      Assert.Equal("&Add", main.AddButton.Text)
                  End Sub)
     End Sub
