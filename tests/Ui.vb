@@ -6,6 +6,7 @@
 Public Module Ui
     Public Const ProductionPort As Integer = 31417
     Public Const TestPort As Integer = 31418
+    Private ReadOnly Answered As New List(Of Form)
 
     ''' <summary>A new data folder: Production holds pdf, tif and a hidden doc; Test holds csv.</summary>
     Public Function NewArchive() As String
@@ -38,12 +39,15 @@ Public Module Ui
         Return main
     End Function
 
-    ''' <summary>Runs a test on the main window and closes the window after it.</summary>
+    ''' <summary>Runs a test on the main window, then disposes the dialogs answered (a dialog left to the
+    ''' finalizer upsets Mono) and closes the window.</summary>
     Public Sub WithMain(ByVal test As Action(Of MainForm))
         Dim main As MainForm = OpenMain()
         Try
             test(main)
         Finally
+            Answered.ForEach(Sub(dialog) dialog.Dispose())
+            Answered.Clear()
             If Not main.IsDisposed Then main.Close()
             Pump(100)
         End Try
@@ -64,6 +68,7 @@ Public Module Ui
                                    Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(form) form.Modal AndAlso form.Visible)
                                    If dialog Is Nothing Then Return
                                    timer.Dispose()
+                                   Answered.Add(dialog)
                                    handler(dialog)
                                End Sub
         timer.Start()
