@@ -318,29 +318,8 @@ int DbCSAddBLOBMimeType(int connection, const char *mimeType, const char *extens
     return i == 0 ? (int)(highest + 1) : 0;
 }
 
-int DbCSUpdateBLOBMimeType(int connection, unsigned type, const char *mimeType, const char *extension, char *errBuf)
-{
-    BlobType *types, *t;
-    int count, result = 1;
-    Connection *c;
-    if (checkValues(mimeType, extension, errBuf))
-        return 1;
-    c = openTable(connection, &types, &count, errBuf);
-    if (c == NULL)
-        return 1;
-    t = findType(types, count, type);
-    if (t == NULL) {
-        snprintf(errBuf, ERR_SIZE, "Unknown BLOB type %u", type);
-    } else {
-        snprintf(t->extension, sizeof t->extension, "%s", extension);
-        snprintf(t->mime, sizeof t->mime, "%s", mimeType);
-        result = writeTable(c, types, count, errBuf) == 0 ? 0 : 1;
-    }
-    free(types);
-    return result;
-}
-
-int DbCSHideBLOBMimeType(int connection, unsigned type, int hidden, char *errBuf)
+/* Sets a type's MIME type and extension, or, when mimeType is NULL, its hidden flag: 0, else 1 with the reason. */
+static int changeType(int connection, unsigned type, const char *mimeType, const char *extension, int hidden, char *errBuf)
 {
     BlobType *types, *t;
     int count, result = 1;
@@ -351,9 +330,24 @@ int DbCSHideBLOBMimeType(int connection, unsigned type, int hidden, char *errBuf
     if (t == NULL) {
         snprintf(errBuf, ERR_SIZE, "Unknown BLOB type %u", type);
     } else {
-        t->hidden = hidden != 0;
+        if (mimeType != NULL) {
+            snprintf(t->extension, sizeof t->extension, "%s", extension);
+            snprintf(t->mime, sizeof t->mime, "%s", mimeType);
+        } else {
+            t->hidden = hidden != 0;
+        }
         result = writeTable(c, types, count, errBuf) == 0 ? 0 : 1;
     }
     free(types);
     return result;
+}
+
+int DbCSUpdateBLOBMimeType(int connection, unsigned type, const char *mimeType, const char *extension, char *errBuf)
+{
+    return checkValues(mimeType, extension, errBuf) ? 1 : changeType(connection, type, mimeType, extension, 0, errBuf);
+}
+
+int DbCSHideBLOBMimeType(int connection, unsigned type, int hidden, char *errBuf)
+{
+    return changeType(connection, type, NULL, NULL, hidden, errBuf);
 }
