@@ -364,7 +364,7 @@ Public Class DbArchive
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="DbCSReleaseLinkHandle")> _
-    Public Shared Sub GetLinkNSrcField()
+    Public Shared Sub ReleaseLinkHandle(ByVal linkBuffer As Integer)
     End Sub
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="DbCSConvertBLOB")> _
@@ -1060,7 +1060,7 @@ Public Class DbArchive
 
         Dim errBuf As New StringBuilder(1024)
         Dim result As [Integer] = IAddBLOBMimeType(connection, mimeType, extension, errBuf)
-        If result <> 0 Then
+        If result = 0 Then
             Return "OK"
         ElseIf result < 0 Then
             Return "AddBLOBMimeType failed with return code " & result

@@ -288,6 +288,7 @@ int GetBMSMimeType(int index, char *mimeType)
     return copyText(index, index >= 0 && index < mimeCount ? mimeArray[index].mime : "", mimeType);
 }
 
+/* Adds a type numbered one above the highest: 0, else 1 with the reason. */
 int DbCSAddBLOBMimeType(int connection, const char *mimeType, const char *extension, char *errBuf)
 {
     BlobType *types, *grown;
@@ -295,10 +296,10 @@ int DbCSAddBLOBMimeType(int connection, const char *mimeType, const char *extens
     unsigned highest = 0;
     Connection *c;
     if (checkValues(mimeType, extension, errBuf))
-        return 0;
+        return 1;
     c = openTable(connection, &types, &count, errBuf);
     if (c == NULL)
-        return 0;
+        return 1;
     for (i = 0; i < count; i++)
         if (types[i].type > highest)
             highest = types[i].type;
@@ -306,7 +307,7 @@ int DbCSAddBLOBMimeType(int connection, const char *mimeType, const char *extens
     if (grown == NULL) {
         free(types);
         snprintf(errBuf, ERR_SIZE, "Out of memory");
-        return 0;
+        return 1;
     }
     types = grown;
     types[count].type = highest + 1;
@@ -315,7 +316,7 @@ int DbCSAddBLOBMimeType(int connection, const char *mimeType, const char *extens
     snprintf(types[count].mime, sizeof types[count].mime, "%s", mimeType);
     i = writeTable(c, types, count + 1, errBuf);
     free(types);
-    return i == 0 ? (int)(highest + 1) : 0;
+    return i == 0 ? 0 : 1;
 }
 
 /* Sets a type's MIME type and extension, or, when mimeType is NULL, its hidden flag: 0, else 1 with the reason. */
