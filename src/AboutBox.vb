@@ -12,8 +12,7 @@ Public Class AboutBox
     Public Sub New()
         MyBase.New()
         InitializeComponent()
-        ' Any failure below leaves the logo blank and skips the AddForm registration, but the
-        ' dialog still opens.
+        ' Any failure below leaves the logo blank, but the dialog is still registered and opens.
         Try
             Dim MyBranchLogo As Bitmap
             Dim ImageFile As String
@@ -29,17 +28,17 @@ Public Class AboutBox
             ImagePath = CStr(SRegKey.GetValue("StylePath") & String.Empty)
             Dim DefaultStyle As String
             DefaultStyle = CStr(SRegKey.GetValue("Style") & String.Empty)
+            SRegKey.Close()
             ImagePath = Path.Combine(ImagePath, DefaultStyle)
             ImageFile = System.Configuration.ConfigurationManager.AppSettings("BranchLogo")
 
             MyBranchLogo = New Bitmap(Path.Combine(ImagePath, ImageFile))
             picLogo.Image = MyBranchLogo
 
-            ZALBEREN.Globalization.UIFactory.Instance.AddForm(Me)
-
         Catch ex As Exception
 
         End Try
+        ZALBEREN.Globalization.UIFactory.Instance.AddForm(Me)
 
 
     End Sub

@@ -16,6 +16,7 @@ Public Class BaseForm
             ' string.
             Dim vsStylePath As String = CStr(styleRegistryKey.GetValue("StylePath") & String.Empty)
             Dim vsStyle As String = CStr(styleRegistryKey.GetValue("Style") & String.Empty)
+            styleRegistryKey.Close()
             vsStylePath = Path.Combine(vsStylePath, vsStyle)
             Me.Icon = My.Resources.V1_Document_Archiving_Icon
         Catch ex As Exception

@@ -41,8 +41,8 @@ End Try
         End Try
     End Sub
 
-    Private Sub PasswordTextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PasswordTextBox.TextChanged
-        ' Runs only on password edits; OK starts disabled in the designer.
+    Private Sub PasswordTextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PasswordTextBox.TextChanged, UsernameTextBox.TextChanged
+        ' Runs on user name and password edits; OK starts disabled in the designer.
         If UsernameTextBox.Text = String.Empty Or PasswordTextBox.Text = String.Empty Then
             OK.Enabled = False
         Else
@@ -67,22 +67,21 @@ End Try
         'This call is required by the Windows Form Designer.
         InitializeComponent()
 
-        ' Any failure here leaves the logo empty and also skips UIFactory.AddForm, since that call
-        ' comes after the logo steps.
+        ' Any failure here leaves the logo empty; the form is still registered with UIFactory.
         Try
             'Show the branch logo from the current style folder
             Dim key As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(System.Configuration.ConfigurationManager.AppSettings("StyleRegistryPath"))
             ' Appending String.Empty turns a missing registry value into an empty string.
             Dim stylePath As String = key.GetValue("StylePath") & String.Empty
             Dim style As String = key.GetValue("Style") & String.Empty
+            key.Close()
             stylePath = System.IO.Path.Combine(stylePath, style)
             Dim logoName As String = System.Configuration.ConfigurationManager.AppSettings("BranchLogo")
             Dim logobitmap As New System.Drawing.Bitmap(System.IO.Path.Combine(stylePath, logoName))
             Me.picLogo.Image = logobitmap
-
-            UIFactory.Instance.AddForm(Me)
         Catch ex As Exception
 
         End Try
+        UIFactory.Instance.AddForm(Me)
     End Sub
 End Class

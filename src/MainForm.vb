@@ -91,11 +91,16 @@ Public Class MainForm
 #Region "Form Event Handlers"
 
     ''' <summary>
-    ''' The session is ended only when it was started through DbLogin.
+    ''' The DbLogin session is ended only when it was started through DbLogin; an open archive
+    ''' connection is logged off and closed.
     ''' </summary>
     Private Sub MainForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If UseDbLogin() Then
             m_dblilogon.EndSession()
+        End If
+        If connection <> 0 Then
+            DbArchive.Logoff(connection)
+            DbArchive.Disconnect(connection)
         End If
     End Sub
 
@@ -153,36 +158,46 @@ Public Class MainForm
                     DbArchive.Disconnect(connection)
                 End If
                 connection = DbArchive.Connect(serverName, serverPort)
-                Dim sid As Integer = DbArchive.DbCSSIDLogon(connection, dbLoginSID, loginFailReason)
                 If connection = 0 Then
                     MsgBox(MessageFactory.GetString("ErrorConnection") + serverName + " " + MessageFactory.GetString("ErrorPort") + CStr(serverPort))
                     Me.UltraGridBagLayoutPanel2.Enabled = False
                     Return
                 End If
+                Dim sid As Integer = DbArchive.DbCSSIDLogon(connection, dbLoginSID, loginFailReason)
                 ' Check if we got a valid SID and if so then enable the main window buttons
                 If loginFailReason = 0 Then
                     logonSID = CType(sid, UInt32)
                     Me.UltraGridBagLayoutPanel2.Enabled = True
                     UpdateAddButtonStatus()
                     LoadFromServer()
+                Else
+                    ' A rejected logon is shown, and the old session number is dropped so Add stays off.
+                    ValidLoginStatus(loginFailReason)
+                    logonSID = 0
+                    UpdateAddButtonStatus()
                 End If
 
             ElseIf connection = 0 Then
                 ' try making the connection
                 connection = DbArchive.Connect(serverName, serverPort)
-                Dim sid As Integer = DbArchive.DbCSSIDLogon(connection, dbLoginSID, loginFailReason)
                 ' Disable if we can not connect.
                 If connection = 0 Then
                     MsgBox(MessageFactory.GetString("ErrorConnection") + serverName + " " + MessageFactory.GetString("ErrorPort") + CStr(serverPort))
                     Me.UltraGridBagLayoutPanel2.Enabled = False
                     Return
                 End If
+                Dim sid As Integer = DbArchive.DbCSSIDLogon(connection, dbLoginSID, loginFailReason)
                 ' Check if we got a valid SID and if so then enable the main window buttons
                 If loginFailReason = 0 Then
                     logonSID = CType(sid, UInt32)
                     Me.UltraGridBagLayoutPanel2.Enabled = True
                     UpdateAddButtonStatus()
                     LoadFromServer()
+                Else
+                    ' A rejected logon is shown, and the old session number is dropped so Add stays off.
+                    ValidLoginStatus(loginFailReason)
+                    logonSID = 0
+                    UpdateAddButtonStatus()
                 End If
             Else
                 Me.UltraGridBagLayoutPanel2.Enabled = True
@@ -459,6 +474,7 @@ Public Class MainForm
                 Me.UpdateDisplayFromDLL()
             End If
         Catch ex As Exception
+            MessageBoxEx.ShowErrorMessage(ex.Message)
         End Try
     End Sub
 
@@ -602,7 +618,7 @@ Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' Returns 0 when no row matches, so the first row is activated in that case.
+    ''' Returns the row count, an index past the end, when no row matches, so no row is activated.
     ''' </summary>
     Private Function getLastEditedRow(ByVal TypeNo As String) As Integer
         Dim index As Integer
@@ -614,7 +630,7 @@ Public Class MainForm
                 Return index
             End If
         Next
-        Return index
+        Return BMSGrid.Rows.Count
     End Function
 
     Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
