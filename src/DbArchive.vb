@@ -514,15 +514,15 @@ Public Class DbArchive
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="DbCSGetFailedEntries")> _
-    Private Shared Function IGetFailedEntries(ByVal connection As [Integer], ByVal startUID As [Integer], ByVal maxResults As [Integer], ByVal failStr As StringBuilder) As Integer
+    Private Shared Function IGetFailedEntries(ByVal connection As Integer, ByVal startUID As Integer, ByVal maxResults As Integer, ByVal failStr As StringBuilder) As Integer
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="DbCSGetFailedEntryMessages")> _
-    Private Shared Function IGetFailedEntryMessages(ByVal connection As [Integer], ByVal maxResults As [Integer], ByVal failStr As StringBuilder) As Integer
+    Private Shared Function IGetFailedEntryMessages(ByVal connection As Integer, ByVal maxResults As Integer, ByVal failStr As StringBuilder) As Integer
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="GetFailedEntryN")> _
-    Public Shared Function GetFailedEntryN(ByVal n As [Integer], ByRef buf As FailedEntry) As Integer
+    Public Shared Function GetFailedEntryN(ByVal n As Integer, ByRef buf As FailedEntry) As Integer
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="GetFailedEntryCount")> _
@@ -534,7 +534,7 @@ Public Class DbArchive
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="GetFailedEntryMessageN")> _
-    Public Shared Function GetFailedEntryMessageN(ByVal n As [Integer], ByRef buf As FailedEntry) As Integer
+    Public Shared Function GetFailedEntryMessageN(ByVal n As Integer, ByRef buf As FailedEntry) As Integer
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="GetFailedEntryReferenceCount")> _
@@ -542,7 +542,7 @@ Public Class DbArchive
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="GetFailedEntryReferenceN")> _
-    Public Shared Function GetFailedEntryReferenceN(ByVal reference As UInteger, ByVal n As [Integer], ByRef buf As FailedEntry) As Integer
+    Public Shared Function GetFailedEntryReferenceN(ByVal reference As UInteger, ByVal n As Integer, ByRef buf As FailedEntry) As Integer
     End Function
 
     'Date conversion function
@@ -562,7 +562,7 @@ Public Class DbArchive
 
 #Region "CRM interface"
 
-    Public Shared Function GetFailedEntries(ByVal connection As [Integer], ByVal startUID As [Integer], ByVal maxResults As [Integer]) As String
+    Public Shared Function GetFailedEntries(ByVal connection As Integer, ByVal startUID As Integer, ByVal maxResults As Integer) As String
         Dim failStr As New StringBuilder(1024)
         Dim result As Integer = IGetFailedEntries(connection, startUID, maxResults, failStr)
         ' A positive result returns the native text, a negative one returns the code, and zero
@@ -576,7 +576,7 @@ Public Class DbArchive
         Return "OK"
     End Function
 
-    Public Shared Function GetFailedEntryMessages(ByVal connection As [Integer], ByVal maxResults As [Integer]) As String
+    Public Shared Function GetFailedEntryMessages(ByVal connection As Integer, ByVal maxResults As Integer) As String
         Dim failStr As New StringBuilder(1024)
         Dim result As Integer = IGetFailedEntryMessages(connection, maxResults, failStr)
         ' Same three outcomes as GetFailedEntries.
@@ -595,7 +595,7 @@ Public Class DbArchive
 #Region "CRMTagOps"
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="DbCSGetFETagsForFEUID")> _
-    Private Shared Function IGetFETagsForFEUID(ByVal connection As [Integer], ByVal FEUID As UInteger, ByVal failStr As StringBuilder) As Integer
+    Private Shared Function IGetFETagsForFEUID(ByVal connection As Integer, ByVal FEUID As UInteger, ByVal failStr As StringBuilder) As Integer
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="GetFETagArrayCount")> _
@@ -603,66 +603,66 @@ Public Class DbArchive
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="GetFETagArrayFEUID")> _
-    Public Shared Function GetFETagArrayFEUID(ByVal n As [Integer]) As UInteger
+    Public Shared Function GetFETagArrayFEUID(ByVal n As Integer) As UInteger
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="GetFETagArrayPrePos")> _
-    Public Shared Function GetFETagArrayPrePos(ByVal n As [Integer]) As Integer
+    Public Shared Function GetFETagArrayPrePos(ByVal n As Integer) As Integer
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="GetFETagArrayPostPos")> _
-    Public Shared Function GetFETagArrayPostPos(ByVal n As [Integer]) As Integer
+    Public Shared Function GetFETagArrayPostPos(ByVal n As Integer) As Integer
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="GetFETagArrayTagBufSize")> _
-    Public Shared Function GetFETagArrayTagBufSize(ByVal n As [Integer]) As Integer
+    Public Shared Function GetFETagArrayTagBufSize(ByVal n As Integer) As Integer
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="GetFETagArrayTagBuf")> _
-    Private Shared Function IGetFETagArrayTagBuf(ByVal n As [Integer], ByVal buf As StringBuilder) As Integer
+    Private Shared Function IGetFETagArrayTagBuf(ByVal n As Integer, ByVal buf As StringBuilder) As Integer
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="GetFETagArrayTableName")> _
-    Private Shared Function IGetFETagArrayTableName(ByVal n As [Integer], ByVal buf As StringBuilder, ByVal bufSize As [Integer]) As Integer
+    Private Shared Function IGetFETagArrayTableName(ByVal n As Integer, ByVal buf As StringBuilder, ByVal bufSize As Integer) As Integer
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="GetFETagArrayFieldList")> _
-    Private Shared Function IGetFETagArrayFieldList(ByVal n As [Integer], ByVal buf As StringBuilder, ByVal bufSize As [Integer]) As Integer
+    Private Shared Function IGetFETagArrayFieldList(ByVal n As Integer, ByVal buf As StringBuilder, ByVal bufSize As Integer) As Integer
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="GetFETagArrayFieldValue")> _
-    Private Shared Function IGetFETagArrayFieldValue(ByVal n As [Integer], ByVal fieldName As String, ByVal buf As StringBuilder, ByVal bufSize As [Integer]) As Integer
+    Private Shared Function IGetFETagArrayFieldValue(ByVal n As Integer, ByVal fieldName As String, ByVal buf As StringBuilder, ByVal bufSize As Integer) As Integer
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="TestFieldValid")> _
-    Private Shared Function ITestFieldValid(ByVal rfs As [Integer], ByVal n As [Integer], ByVal fieldValue As String, ByVal buf As StringBuilder) As Integer
+    Private Shared Function ITestFieldValid(ByVal rfs As Integer, ByVal n As Integer, ByVal fieldValue As String, ByVal buf As StringBuilder) As Integer
     End Function
 
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="DbCSFELookup")> _
-    Private Shared Function IFELookup(ByVal connection As [Integer], ByVal tagList As String, ByVal tagArrayPos As [Integer], ByVal errBuf As StringBuilder) As Integer
+    Private Shared Function IFELookup(ByVal connection As Integer, ByVal tagList As String, ByVal tagArrayPos As Integer, ByVal errBuf As StringBuilder) As Integer
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="DbCSFELockEntry")> _
-   Private Shared Function IFELockEntry(ByVal connection As [Integer], ByVal FEUID As UInteger, ByVal errBuf As StringBuilder) As Integer
+   Private Shared Function IFELockEntry(ByVal connection As Integer, ByVal FEUID As UInteger, ByVal errBuf As StringBuilder) As Integer
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="DbCSFEUnlockEntry")> _
-    Private Shared Function IFEUnlockEntry(ByVal connection As [Integer], ByVal FEUID As UInteger, ByVal forceUnlock As [Integer], ByVal errBuf As StringBuilder) As Integer
+    Private Shared Function IFEUnlockEntry(ByVal connection As Integer, ByVal FEUID As UInteger, ByVal forceUnlock As Integer, ByVal errBuf As StringBuilder) As Integer
     End Function
 
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="DbCSProcessFailedEntry")> _
-    Private Shared Function IProcessFailedEntry(ByVal connection As [Integer], ByVal FEUID As UInteger, ByVal prePos As [Integer], ByVal postPos As [Integer], ByVal cmd As [Integer], ByVal tagBuf As String, ByVal errBuf As StringBuilder) As Integer
+    Private Shared Function IProcessFailedEntry(ByVal connection As Integer, ByVal FEUID As UInteger, ByVal prePos As Integer, ByVal postPos As Integer, ByVal cmd As Integer, ByVal tagBuf As String, ByVal errBuf As StringBuilder) As Integer
     End Function
     ''' <summary>
     ''' posArray is a single ByRef Integer so that the address of an array's first element can be
     ''' passed; DeleteFEMessages supplies the element count.
     ''' </summary>
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="DbCSFEDeleteMessages")> _
-    Private Shared Function IDeleteFEMessages(ByVal connection As [Integer], ByRef posArray As [Integer], ByVal arrayCount As [Integer], ByVal errBuf As StringBuilder) As Integer
+    Private Shared Function IDeleteFEMessages(ByVal connection As Integer, ByRef posArray As Integer, ByVal arrayCount As Integer, ByVal errBuf As StringBuilder) As Integer
     End Function
     <System.Runtime.InteropServices.DllImport("DbCSArchive.dll", EntryPoint:="DbCSDeleteFailedEntry")> _
-    Private Shared Function IDeleteFailedEntry(ByVal connection As [Integer], ByVal FEUID As UInteger, ByVal prePos As [Integer], ByVal postPos As [Integer], ByVal errBuf As StringBuilder) As Integer
+    Private Shared Function IDeleteFailedEntry(ByVal connection As Integer, ByVal FEUID As UInteger, ByVal prePos As Integer, ByVal postPos As Integer, ByVal errBuf As StringBuilder) As Integer
     End Function
 
 #End Region
@@ -727,8 +727,6 @@ Public Class DbArchive
     End Function
 
 #End Region
-    '================================================================================
-    ' Class: ELogEntry (light-braces structure version) =============================
 
 #Region "ELogEntry Structure"
     ''' <summary>
@@ -790,13 +788,11 @@ Public Class DbArchive
         ' failStr has 1024 characters of room and no capacity is passed, so the native side must
         ' keep the failure text within it. Only a negative result returns that text.
         Dim result As Integer = DbArchive.IEMailMultipleBLOB(connection, address, subject, msg, failStr)
-        Dim rs As String
         If result < 0 Then
-            rs = failStr.ToString
+            Return failStr.ToString
         Else
-            rs = ""
+            Return ""
         End If
-        Return rs
     End Function
 
     '------------------------------------------------------------------------------
@@ -829,11 +825,11 @@ Public Class DbArchive
     ' the corresponding FEUID row is not present on the server in which case the fail
     ' count for that processing unit is set to (m_rcUnavailable - 1) 
     ' A return value less than 0 indicates a serious failure.
-    Public Shared Function GetFETagsForFEUID(ByVal connection As [Integer], ByVal FEUID As UInteger) As [String]
+    Public Shared Function GetFETagsForFEUID(ByVal connection As Integer, ByVal FEUID As UInteger) As String
         
         Dim failStr As New StringBuilder(1024)
         
-        Dim result As [Integer] = IGetFETagsForFEUID(connection, FEUID, failStr)
+        Dim result As Integer = IGetFETagsForFEUID(connection, FEUID, failStr)
         ' A positive result returns the native text and a negative one returns the code. "OK" is
         ' returned only for zero.
         If result > 0 Then
@@ -846,10 +842,10 @@ Public Class DbArchive
 
     End Function
 
-    Public Shared Function GetFETagArrayTagBuf(ByVal n As [Integer]) As [String]
+    Public Shared Function GetFETagArrayTagBuf(ByVal n As Integer) As String
         
         ' A size below 1 returns "" without calling the native buffer function.
-        Dim bufSize As [Integer] = GetFETagArrayTagBufSize(n)
+        Dim bufSize As Integer = GetFETagArrayTagBufSize(n)
         If bufSize < 1 Then
             Return ""
         End If
@@ -861,7 +857,7 @@ Public Class DbArchive
 
         ' The native call gets no capacity argument, so bufSize + 10 is the only room it has. A
         ' reported size of 50 gives a 60-character buffer.
-        Dim resSize As [Integer] = IGetFETagArrayTagBuf(n, buf)
+        Dim resSize As Integer = IGetFETagArrayTagBuf(n, buf)
         If resSize > 0 Then
             Return buf.ToString()
         Else
@@ -870,7 +866,7 @@ Public Class DbArchive
         
     End Function
 
-    Public Shared Function GetFETagArrayTableName(ByVal n As [Integer]) As [String]
+    Public Shared Function GetFETagArrayTableName(ByVal n As Integer) As String
         
         Dim resBuf As New StringBuilder(128)
         ' The literal 128 must match the builder capacity above; change both together.
@@ -883,7 +879,7 @@ Public Class DbArchive
         
     End Function
 
-    Public Shared Function GetFETagArrayFieldList(ByVal n As [Integer]) As [String]
+    Public Shared Function GetFETagArrayFieldList(ByVal n As Integer) As String
         
         Dim resBuf As New StringBuilder(2048)
         ' The literal 2048 must match the builder capacity above; change both together.
@@ -896,7 +892,7 @@ Public Class DbArchive
         
     End Function
 
-    Public Shared Function GetFETagArrayFieldValue(ByVal n As [Integer], ByVal fieldName As [String]) As [String]
+    Public Shared Function GetFETagArrayFieldValue(ByVal n As Integer, ByVal fieldName As String) As String
         
         Dim resBuf As New StringBuilder(4096)
         ' The literal 4096 must match the builder capacity above; change both together.
@@ -921,7 +917,7 @@ Public Class DbArchive
     ' fieldValue = the string containing the new fieldValue
     '===============================================================================
 
-    Public Shared Function TestFieldValid(ByVal rfs As [Int32], ByVal n As [Integer], ByVal fieldValue As [String]) As [String]
+    Public Shared Function TestFieldValid(ByVal rfs As Int32, ByVal n As Integer, ByVal fieldValue As String) As String
         
         Dim failStr As New StringBuilder(4096)
         
@@ -938,9 +934,9 @@ Public Class DbArchive
 
     'method to lookup tags and set the docHandle for the row.
     ' This is used to refresh the information when a doc form is shown.
-    Public Shared Function FELookup(ByVal connection As [Integer], _
-                                    ByVal tagList As [String], _
-                                    ByVal tagArrayPos As [Integer]) As String
+    Public Shared Function FELookup(ByVal connection As Integer, _
+                                    ByVal tagList As String, _
+                                    ByVal tagArrayPos As Integer) As String
 
         Dim errBuf As New StringBuilder(4096)
         Dim result As Integer = IFELookup(connection, tagList, tagArrayPos, errBuf)
@@ -954,12 +950,12 @@ Public Class DbArchive
     End Function
 
     'Method to client lock entry
-    Public Shared Function FELockEntry(ByVal connection As [Integer], _
-                                      ByVal FEUID As UInteger) As [String]
+    Public Shared Function FELockEntry(ByVal connection As Integer, _
+                                      ByVal FEUID As UInteger) As String
 
         Dim errBuf As New StringBuilder(1024)
 
-        Dim result As [Integer] = IFELockEntry(connection, FEUID, errBuf)
+        Dim result As Integer = IFELockEntry(connection, FEUID, errBuf)
         ' A non-negative result never yields "OK"; it returns the errBuf text, which may be empty.
         If result < 0 Then
             Return "Lock failed entry failed with return code " & result
@@ -968,12 +964,12 @@ Public Class DbArchive
     End Function
 
     'Method to client unlock entry
-    Public Shared Function FEUnlockEntry(ByVal connection As [Integer], _
+    Public Shared Function FEUnlockEntry(ByVal connection As Integer, _
                                       ByVal FEUID As UInteger, _
-                                      ByVal forceUnlock As [Integer]) As [String]
+                                      ByVal forceUnlock As Integer) As String
 
         Dim errBuf As New StringBuilder(1024)
-        Dim result As [Integer] = IFEUnlockEntry(connection, FEUID, forceUnlock, errBuf)
+        Dim result As Integer = IFEUnlockEntry(connection, FEUID, forceUnlock, errBuf)
         ' As in FELockEntry, a non-negative result returns the errBuf text rather than "OK".
         If result < 0 Then
             Return "Unlock failed entry failed with return code " & result
@@ -981,16 +977,16 @@ Public Class DbArchive
         Return errBuf.ToString()
     End Function
 
-    Public Shared Function ProcessFailedEntry(ByVal connection As [Integer], _
+    Public Shared Function ProcessFailedEntry(ByVal connection As Integer, _
                                       ByVal FEUID As UInteger, _
-                                      ByVal prePos As [Integer], _
-                                      ByVal postPos As [Integer], _
-                                      ByVal cmd As [Integer], _
-                                      ByVal tagBuf As [String]) As [String]
+                                      ByVal prePos As Integer, _
+                                      ByVal postPos As Integer, _
+                                      ByVal cmd As Integer, _
+                                      ByVal tagBuf As String) As String
 
         Dim errBuf As New StringBuilder(4096)
 
-        Dim result As [Integer] = IProcessFailedEntry(connection, FEUID, prePos, postPos, cmd, tagBuf, errBuf)
+        Dim result As Integer = IProcessFailedEntry(connection, FEUID, prePos, postPos, cmd, tagBuf, errBuf)
         ' Zero gives "OK", a negative result gives the code, and a positive result gives the
         ' native text from errBuf.
         If result = 0 Then
@@ -1001,8 +997,8 @@ Public Class DbArchive
         Return errBuf.ToString()
     End Function
 
-    Public Shared Function DeleteFEMessages(ByVal connection As [Integer], _
-                                      ByRef posArray As [Integer]()) As [String]
+    Public Shared Function DeleteFEMessages(ByVal connection As Integer, _
+                                      ByRef posArray As Integer()) As String
 
         Dim errBuf As New StringBuilder(1024)
 
@@ -1011,7 +1007,7 @@ Public Class DbArchive
         ' it how many Integers to read from there. An empty array throws IndexOutOfRangeException
         ' on posArray(0) before any native call is made, and Nothing throws
         ' NullReferenceException.
-        Dim result As [Integer] = IDeleteFEMessages(connection, posArray(0), DirectCast(UBound(posArray) + 1, [Integer]), errBuf)
+        Dim result As Integer = IDeleteFEMessages(connection, posArray(0), UBound(posArray) + 1, errBuf)
         ' Same three outcomes as ProcessFailedEntry.
         If result = 0 Then
             Return "OK"
@@ -1021,13 +1017,13 @@ Public Class DbArchive
         Return errBuf.ToString()
     End Function
 
-    Public Shared Function DeleteFailedEntry(ByVal connection As [Integer], _
+    Public Shared Function DeleteFailedEntry(ByVal connection As Integer, _
                                       ByVal FEUID As UInteger, _
-                                      ByVal prePos As [Integer], _
-                                      ByVal postPos As [Integer]) As [String]
+                                      ByVal prePos As Integer, _
+                                      ByVal postPos As Integer) As String
 
         Dim errBuf As New StringBuilder(1024)
-        Dim result As [Integer] = IDeleteFailedEntry(connection, FEUID, prePos, postPos, errBuf)
+        Dim result As Integer = IDeleteFailedEntry(connection, FEUID, prePos, postPos, errBuf)
         ' Same three outcomes as ProcessFailedEntry.
         If result = 0 Then
             Return "OK"
@@ -1037,12 +1033,12 @@ Public Class DbArchive
         Return errBuf.ToString()
     End Function
 
-    Public Shared Function GetFailedEntryTableStats(ByVal connection As [Integer], ByRef rowCount As Integer, ByRef deletedCount As [Integer]) As [String]
+    Public Shared Function GetFailedEntryTableStats(ByVal connection As Integer, ByRef rowCount As Integer, ByRef deletedCount As Integer) As String
 
         Dim errBuf As New StringBuilder(1024)
         ' rowCount and deletedCount are written by the native call through ByRef before the result
         ' is checked, whatever the outcome.
-        Dim result As [Integer] = IGetFailedEntryTableStats(connection, rowCount, deletedCount, errBuf)
+        Dim result As Integer = IGetFailedEntryTableStats(connection, rowCount, deletedCount, errBuf)
         ' Same three outcomes as ProcessFailedEntry.
         If result = 0 Then
             Return "OK"
@@ -1056,10 +1052,10 @@ Public Class DbArchive
 
 #Region "ZALBEREN Data Management"
 
-    Public Shared Function AddBLOBMimeType(ByVal connection As [Integer], ByVal mimeType As String, ByVal extension As String) As [String]
+    Public Shared Function AddBLOBMimeType(ByVal connection As Integer, ByVal mimeType As String, ByVal extension As String) As String
 
         Dim errBuf As New StringBuilder(1024)
-        Dim result As [Integer] = IAddBLOBMimeType(connection, mimeType, extension, errBuf)
+        Dim result As Integer = IAddBLOBMimeType(connection, mimeType, extension, errBuf)
         If result = 0 Then
             Return "OK"
         ElseIf result < 0 Then
@@ -1068,10 +1064,10 @@ Public Class DbArchive
         Return errBuf.ToString()
     End Function
 
-    Public Shared Function HideBLOBMimeType(ByVal connection As [Integer], ByVal BLOBType As UInteger, ByVal hidden As Integer) As [String]
+    Public Shared Function HideBLOBMimeType(ByVal connection As Integer, ByVal BLOBType As UInteger, ByVal hidden As Integer) As String
 
         Dim errBuf As New StringBuilder(1024)
-        Dim result As [Integer] = IHideBLOBMimeType(connection, BLOBType, hidden, errBuf)
+        Dim result As Integer = IHideBLOBMimeType(connection, BLOBType, hidden, errBuf)
         ' Only zero means success. Any other result, negative included, returns the errBuf text
         ' without the code.
         If result = 0 Then
@@ -1080,7 +1076,7 @@ Public Class DbArchive
         Return errBuf.ToString()
     End Function
 
-    Public Shared Function GetBLOBTypeFromName(ByVal connection As [Integer], ByVal BLOBTypeName As String, ByRef BLOBType As UInteger) As [String]
+    Public Shared Function GetBLOBTypeFromName(ByVal connection As Integer, ByVal BLOBTypeName As String, ByRef BLOBType As UInteger) As String
 
         Dim errBuf As New StringBuilder(1024)
         ' With integer overflow checking on, which is the VB default, a negative native result
@@ -1093,9 +1089,9 @@ Public Class DbArchive
         Return errBuf.ToString()
     End Function
 
-    Public Shared Function GetBLOBMimeArray(ByVal connection As [Integer]) As [String]
+    Public Shared Function GetBLOBMimeArray(ByVal connection As Integer) As String
         Dim errBuf As New StringBuilder(1024)
-        Dim result As [Integer] = IGetBLOBMimeArray(connection, errBuf)
+        Dim result As Integer = IGetBLOBMimeArray(connection, errBuf)
         ' Any non-negative result counts as success. The code and the errBuf text are reported
         ' only for a negative result.
         If result >= 0 Then
@@ -1115,7 +1111,7 @@ Public Class DbArchive
         Return ""
     End Function
 
-    Public Shared Shadows Function GetBMSMimeType(ByVal index As Integer) As String
+    Public Shared Function GetBMSMimeType(ByVal index As Integer) As String
         Dim result As Int32
         Dim sb As New System.Text.StringBuilder(1024)
         ' The native call gets no capacity, so 1024 characters is the only room for the MIME type.
@@ -1126,9 +1122,9 @@ Public Class DbArchive
         Return ""
     End Function
 
-    Public Shared Function UpdateBLOBMimeType(ByVal connection As Integer, ByVal BLOBType As UInteger, ByVal mimeType As String, ByVal extension As String) As [String]
+    Public Shared Function UpdateBLOBMimeType(ByVal connection As Integer, ByVal BLOBType As UInteger, ByVal mimeType As String, ByVal extension As String) As String
         Dim errBuf As New StringBuilder(1024)
-        Dim result As [Integer] = IUpdateBLOBMimeType(connection, BLOBType, mimeType, extension, errBuf)
+        Dim result As Integer = IUpdateBLOBMimeType(connection, BLOBType, mimeType, extension, errBuf)
         ' Only zero means success. Any other result returns the errBuf text without the code.
         If result = 0 Then
             Return "OK"
