@@ -9,27 +9,27 @@ Public Class MainForm
 #Region "Style Inter Operation."
 
     Public Function ApplyStyling(ByVal resourceName As String, ByVal loadFavIcon As Boolean) As Boolean
-        Dim sc As RegistryKey
+        Dim styleKey As RegistryKey
         Dim programsPath As String
-        sc = Registry.CurrentUser.CreateSubKey("Styles")
+        styleKey = Registry.CurrentUser.CreateSubKey("Styles")
         programsPath = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonProgramFiles)
         Dim stylePath As String = System.IO.Path.Combine(programsPath, "ElviRa Shared\\Styles")
         Dim styleName As String = "Current"
         ' Machine-wide settings override the built-in defaults, and the per-user key read next
         ' overrides both.
-        sc = Registry.LocalMachine.OpenSubKey("SOFTWARE\\ElviRa\\Style")
-        If sc IsNot Nothing Then
+        styleKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\ElviRa\\Style")
+        If styleKey IsNot Nothing Then
             ' GetValue falls back to the current value, so a missing entry keeps whatever the
             ' previous step chose.
-            stylePath = sc.GetValue("StylePath", stylePath).ToString()
-            styleName = sc.GetValue("Style", styleName).ToString()
-            sc.Close()
+            stylePath = styleKey.GetValue("StylePath", stylePath).ToString()
+            styleName = styleKey.GetValue("Style", styleName).ToString()
+            styleKey.Close()
         End If
-        sc = Registry.CurrentUser.OpenSubKey("SOFTWARE\\ElviRa\\Style")
-        If sc IsNot Nothing Then
-            stylePath = sc.GetValue("StylePath", stylePath).ToString()
-            styleName = sc.GetValue("Style", styleName).ToString()
-            sc.Close()
+        styleKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\\ElviRa\\Style")
+        If styleKey IsNot Nothing Then
+            stylePath = styleKey.GetValue("StylePath", stylePath).ToString()
+            styleName = styleKey.GetValue("Style", styleName).ToString()
+            styleKey.Close()
         End If
         If (Not String.IsNullOrEmpty(stylePath)) And (Not String.IsNullOrEmpty(styleName)) Then
             stylePath = System.IO.Path.Combine(stylePath, styleName)
@@ -150,8 +150,8 @@ Public Class MainForm
                 serverPort = GetSetting("DbConsole", "Server", "Port", "31417")
             End If
             ' Check if we need to open the connection
-            Dim bCheckBoxChecked = Boolean.Parse(GetSetting("DbConsole", "Server", "Change", "True"))
-            If bCheckBoxChecked Then
+            Dim bServerChanged = Boolean.Parse(GetSetting("DbConsole", "Server", "Change", "True"))
+            If bServerChanged Then
                 ' If the connection has already been opened, then close it
                 If connection <> 0 Then
                     DbArchive.Logoff(connection)
@@ -263,7 +263,7 @@ Public Class MainForm
 
     '_________________________________________________________________________
     ' ToolClick
-    Private Sub UltraToolbarsManager1_ToolClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolClickEventArgs) Handles TmrMenu.ToolClick
+    Private Sub TmrMenu_ToolClick(ByVal sender As Object, ByVal e As Infragistics.Win.UltraWinToolbars.ToolClickEventArgs) Handles TmrMenu.ToolClick
 
         ' Determine which menu tool was selected 
         Dim strKey As String = e.Tool.Key
@@ -281,13 +281,13 @@ Public Class MainForm
                 UpdateDisplayFromDLL()
             Case "menuChangeEnvironment"
                 ' A fresh table is built for each dialog with the keys that dialog reads.
-                m_hasParam = New Hashtable()
-                m_hasParam.Add("UserName", m_dblilogon.GetUserName)
-                m_hasParam.Add("CurrEnv", m_runningEvn)
-                m_hasParam.Add("DefaultEnv", m_dblilogon.GetCurDefaultEnv)
-                m_hasParam.Add("AppName", "Dbarchive")
-                m_hasParam.Add("CurrLanguage", m_runningLanguage)
-                Dim frmc As New DbLoginLib.frmChangeEnvironment(m_hasParam)
+                m_dialogParams = New Hashtable()
+                m_dialogParams.Add("UserName", m_dblilogon.GetUserName)
+                m_dialogParams.Add("CurrEnv", m_runningEnv)
+                m_dialogParams.Add("DefaultEnv", m_dblilogon.GetCurDefaultEnv)
+                m_dialogParams.Add("AppName", "Dbarchive")
+                m_dialogParams.Add("CurrLanguage", m_runningLanguage)
+                Dim frmc As New DbLoginLib.frmChangeEnvironment(m_dialogParams)
                 frmc.changeEnvironment = New DbLoginLib.Util.ChangeEnvironment(AddressOf changeEnvironment)
                 If frmc.ShowDialog <> DialogResult.OK Then
                     UpdateStatus(MessageFactory.GetString("NoChange"))
@@ -298,64 +298,64 @@ Public Class MainForm
                 Me.AfterChangeUser()
                 ' The user counts as changed only when the name differs after the logon dialog.
                 If previousUserName <> m_dblilogon.GetUserName Then
-                    m_runningEvn = m_dblilogon.GetStartupEnvironment
-                    sbBLOBTypeManager.Panels(0).Text = m_runningEvn
-                    Me.changeLanguage(m_dblilogon.GetCurLanguage(m_runningEvn), False)
+                    m_runningEnv = m_dblilogon.GetStartupEnvironment
+                    sbBLOBTypeManager.Panels(0).Text = m_runningEnv
+                    Me.changeLanguage(m_dblilogon.GetCurLanguage(m_runningEnv), False)
                     UpdateStatus(MessageFactory.GetString("NewUser"))
                 Else
                     UpdateStatus(MessageFactory.GetString("NoChange"))
                 End If
             Case "menuChangePassword"
-                m_hasParam = New Hashtable()
-                m_hasParam.Add("UserName", m_dblilogon.GetUserName)
-                m_hasParam.Add("CurrLanguage", m_runningLanguage)
+                m_dialogParams = New Hashtable()
+                m_dialogParams.Add("UserName", m_dblilogon.GetUserName)
+                m_dialogParams.Add("CurrLanguage", m_runningLanguage)
 
-                Dim frmc As New DbLoginLib.frmChangePassword(m_hasParam)
+                Dim frmc As New DbLoginLib.frmChangePassword(m_dialogParams)
                 If frmc.ShowDialog <> DialogResult.OK Then
                     UpdateStatus(MessageFactory.GetString("NoChange"))
                 End If
             Case "menuChangeLanguage"
-                m_hasParam = New Hashtable()
-                m_hasParam.Add("UserName", m_dblilogon.GetUserName)
-                m_hasParam.Add("EnvName", m_runningEvn)
-                m_hasParam.Add("CurrLanguage", m_runningLanguage)
-                m_hasParam.Add("DefaultLanguage", m_dblilogon.GetCurLanguage(m_runningEvn))
+                m_dialogParams = New Hashtable()
+                m_dialogParams.Add("UserName", m_dblilogon.GetUserName)
+                m_dialogParams.Add("EnvName", m_runningEnv)
+                m_dialogParams.Add("CurrLanguage", m_runningLanguage)
+                m_dialogParams.Add("DefaultLanguage", m_dblilogon.GetCurLanguage(m_runningEnv))
                 ' The LanguageList application setting must exist; a missing entry throws here.
-                m_hasParam.Add("LanguageList", System.Configuration.ConfigurationManager.AppSettings("LanguageList").ToString)
-                Dim frmc As New DbLoginLib.frmChangeLanguage(m_hasParam)
+                m_dialogParams.Add("LanguageList", System.Configuration.ConfigurationManager.AppSettings("LanguageList").ToString)
+                Dim frmc As New DbLoginLib.frmChangeLanguage(m_dialogParams)
                 frmc.changeLanguage = New DbLoginLib.Util.ChangeLanguage(AddressOf changeLanguage)
                 If frmc.ShowDialog <> DialogResult.OK Then
                     UpdateStatus(MessageFactory.GetString("NoChange"))
                 End If
             Case "menuCurrentStatus"
-                m_hasParam = New Hashtable()
-                m_hasParam.Add("UserName", m_dblilogon.GetUserName)
-                m_hasParam.Add("CurEnvName", m_runningEvn)
-                m_hasParam.Add("DefaultEnvName", m_dblilogon.GetCurDefaultEnv)
-                m_hasParam.Add("CurrLanguage", m_runningLanguage)
-                m_hasParam.Add("DefaultLanguage", m_dblilogon.GetCurLanguage(m_runningEvn))
-                Dim frmc As New DbLoginLib.frmCurrentStatus(m_hasParam)
+                m_dialogParams = New Hashtable()
+                m_dialogParams.Add("UserName", m_dblilogon.GetUserName)
+                m_dialogParams.Add("CurEnvName", m_runningEnv)
+                m_dialogParams.Add("DefaultEnvName", m_dblilogon.GetCurDefaultEnv)
+                m_dialogParams.Add("CurrLanguage", m_runningLanguage)
+                m_dialogParams.Add("DefaultLanguage", m_dblilogon.GetCurLanguage(m_runningEnv))
+                Dim frmc As New DbLoginLib.frmCurrentStatus(m_dialogParams)
                 frmc.ShowDialog(Me)
             Case "mniHelp"
                 HelpFile.GetHelp(Me, "10", "", "mniHelp")
         End Select
 
 
-    End Sub 'UltraToolbarsManager1_ToolClick
+    End Sub 'TmrMenu_ToolClick
 
     Private Sub changeEnvironment(ByVal EnvName As String)
         sbBLOBTypeManager.Panels(0).Text = EnvName
         ' The status panel shows the chosen name even when it matches the running environment.
-        If EnvName = m_runningEvn Then
+        If EnvName = m_runningEnv Then
             UpdateStatus(MessageFactory.GetString("NoChange"))
         Else
-            m_runningEvn = EnvName
+            m_runningEnv = EnvName
             UpdateStatus(MessageFactory.GetString("NewEnvironment") + " - " + EnvName)
 
             ' Passing True looks the archive server up again for the new environment.
             LoadData(True)
             ' Need to add the changeLanguage function, otherwise does not sweep the status
-            Me.changeLanguage(m_dblilogon.GetCurLanguage(m_runningEvn), False)
+            Me.changeLanguage(m_dblilogon.GetCurLanguage(m_runningEnv), False)
         End If
     End Sub
 
@@ -373,7 +373,7 @@ Public Class MainForm
 
             ' Keeps the environment-change message in the status bar from being replaced by No
             ' change.
-            If bUpdateStatus And (Not sbBLOBTypeManager.Panels(1).Text = MessageFactory.GetString("NewEnvironment") + " - " + m_runningEvn) Then
+            If bUpdateStatus And (Not sbBLOBTypeManager.Panels(1).Text = MessageFactory.GetString("NewEnvironment") + " - " + m_runningEnv) Then
                 UpdateStatus(MessageFactory.GetString("NoChange"))
             End If
         Else
@@ -398,11 +398,11 @@ Public Class MainForm
                 Return
             Else
                 Me.AfterChangeUser()
-                m_runningEvn = m_dblilogon.GetStartupEnvironment
+                m_runningEnv = m_dblilogon.GetStartupEnvironment
 
-                sbBLOBTypeManager.Panels(0).Text = m_runningEvn
+                sbBLOBTypeManager.Panels(0).Text = m_runningEnv
 
-                m_runningLanguage = m_dblilogon.GetCurLanguage(m_runningEvn)
+                m_runningLanguage = m_dblilogon.GetCurLanguage(m_runningEnv)
                 m_username = m_dblilogon.GetUserName
                 Me.changeLanguage(m_runningLanguage, True)
             End If
@@ -412,8 +412,8 @@ Public Class MainForm
         ' Runs without DbLogin too, in which case the environment name is still Nothing.
         LoadData(True)
     End Sub
-    Private m_hasParam As New Hashtable
-    Private m_runningEvn As String
+    Private m_dialogParams As New Hashtable
+    Private m_runningEnv As String
     Private m_runningLanguage As String
     Private m_username As String
 
@@ -421,7 +421,7 @@ Public Class MainForm
         ' A server is looked up whenever asked to, or when none is known yet; if the lookup fails
         ' the form closes.
         If findServers Or String.IsNullOrEmpty(serverName) Then
-            serverName = SyriRia.DbLoginIf.FindServer(m_runningEvn, "DbArchive", "Write", serverPort)
+            serverName = SyriRia.DbLoginIf.FindServer(m_runningEnv, "DbArchive", "Write", serverPort)
             If String.IsNullOrEmpty(serverName) Then
                 MessageBoxEx.ShowErrorMessage(MessageFactory.GetString("ERR_NO_ARCHIVE_SERVER", "Cannot find archive server"))
                 Me.Close()
@@ -530,7 +530,7 @@ Public Class MainForm
         extension = System.Text.Encoding.Default.GetString(System.Text.Encoding.UTF8.GetBytes(extension))
         ' Captured before curBLOB is reset below, so ActiveRow can still find the updated row
         ' after the reload.
-        Dim insertAfter As String = curBLOB
+        Dim editedBLOB As String = curBLOB
         ' A curBLOB of 0 means add mode; any other value is the type number being updated.
         If curBLOB = 0 Then
             result = DbArchive.AddBLOBMimeType(connection, Mime, extension)
@@ -558,7 +558,7 @@ Public Class MainForm
         ' The grid is rebuilt from the server before reselecting, so ActiveRow searches the fresh
         ' rows.
         LoadFromServer()
-        ActiveRow(insertAfter, Mime, extension)
+        ActiveRow(editedBLOB, Mime, extension)
     End Sub
 
     Private Sub UpdateAddButtonStatus()
