@@ -165,7 +165,7 @@ Public Class MainForm
                 End If
                 Dim sid As Integer = DbArchive.DbCSSIDLogon(connection, dbLoginSID, loginFailReason)
                 ' Check if we got a valid SID and if so then enable the main window buttons
-                If loginFailReason = 0 Then
+                If loginFailReason = LoginFailReasonType.None Then
                     logonSID = CType(sid, UInt32)
                     Me.UltraGridBagLayoutPanel2.Enabled = True
                     UpdateAddButtonStatus()
@@ -188,7 +188,7 @@ Public Class MainForm
                 End If
                 Dim sid As Integer = DbArchive.DbCSSIDLogon(connection, dbLoginSID, loginFailReason)
                 ' Check if we got a valid SID and if so then enable the main window buttons
-                If loginFailReason = 0 Then
+                If loginFailReason = LoginFailReasonType.None Then
                     logonSID = CType(sid, UInt32)
                     Me.UltraGridBagLayoutPanel2.Enabled = True
                     UpdateAddButtonStatus()
@@ -229,8 +229,6 @@ Public Class MainForm
         For index As Int64 = 0 To DbArchive.GetBLOBMimeArrayCount() - 1
             ' Hidden types are listed only while the Show hidden entries menu item is checked.
             If (DbArchive.GetBMSHidden(index) = 0) Or stsbtnHidden.Checked Then
-                Dim extension As String = DbArchive.GetBMSExtension(index)
-                Dim Mime As String = DbArchive.GetBMSMimeType(index)
                 Dim newRow As DataRow = dTable.NewRow()
 
                 newRow("TypeNo") = DbArchive.GetBMSBLOBType(index)
@@ -255,7 +253,7 @@ Public Class MainForm
         ' On failure the message is shown but the grid is still refreshed from the array DbArchive
         ' holds.
         If result <> "OK" Then
-            MsgBox(Trim(result), 0, MessageFactory.GetString("ErrorGetMime"))
+            MsgBox(Trim(result), MsgBoxStyle.OkOnly, MessageFactory.GetString("ErrorGetMime"))
         End If
         ' Update summary grid
         UpdateDisplayFromDLL()
@@ -487,25 +485,25 @@ Public Class MainForm
     ''' value, including codes outside that range, counts as success.
     ''' </summary>
     Private Function ValidLoginStatus(ByVal failReason As Integer) As Boolean
-        If failReason = 1 Then
+        If failReason = LoginFailReasonType.Invalid_UserName Then
             MessageBoxEx.ShowWarningMessage(MessageFactory.GetString("UserLogin_InvalidUserNamePassword"))
             Return False
-        ElseIf failReason = 2 Then
+        ElseIf failReason = LoginFailReasonType.Max_Users_LoggedOn Then
             MessageBoxEx.ShowWarningMessage(MessageFactory.GetString("UserLogin_LimitedConnection"))
             Return False
-        ElseIf failReason = 3 Then
+        ElseIf failReason = LoginFailReasonType.No_Logon_List Then
             MessageBoxEx.ShowWarningMessage(MessageFactory.GetString("UserLogin_NoDbArchiveAvailable"))
             Return False
-        ElseIf failReason = 4 Then
+        ElseIf failReason = LoginFailReasonType.No_User_Data Then
             MessageBoxEx.ShowWarningMessage(MessageFactory.GetString("UserLogin_NoDbArchiveUserData"))
             Return False
-        ElseIf failReason = 5 Then
+        ElseIf failReason = LoginFailReasonType.Invalid_Access_Level Then
             MessageBoxEx.ShowWarningMessage(MessageFactory.GetString("UserLogin_InvalidAccessLevel"))
             Return False
-        ElseIf failReason = 6 Then
+        ElseIf failReason = LoginFailReasonType.Invalid_Args Then
             MessageBoxEx.ShowWarningMessage(MessageFactory.GetString("UserLogin_InvalidArguments"))
             Return False
-        ElseIf failReason = 7 Then
+        ElseIf failReason = LoginFailReasonType.Comms_Error Then
             MessageBoxEx.ShowWarningMessage(MessageFactory.GetString("UserLogin_CommonicationsError"))
             Return False
         Else
@@ -535,7 +533,7 @@ Public Class MainForm
         If curBLOB = 0 Then
             result = DbArchive.AddBLOBMimeType(connection, Mime, extension)
             If result <> "OK" Then
-                MsgBox(Trim(result), 0, MessageFactory.GetString("ErrorAdd"))
+                MsgBox(Trim(result), MsgBoxStyle.OkOnly, MessageFactory.GetString("ErrorAdd"))
             Else
                 ExtensionTextBox.Text = String.Empty
                 MimeTextBox.Text = String.Empty
@@ -546,7 +544,7 @@ Public Class MainForm
         Else
             result = DbArchive.UpdateBLOBMimeType(connection, curBLOB, Mime, extension)
             If result <> "OK" Then
-                MsgBox(Trim(result), 0, MessageFactory.GetString("ErrorUpdate"))
+                MsgBox(Trim(result), MsgBoxStyle.OkOnly, MessageFactory.GetString("ErrorUpdate"))
 
             Else
                 ExtensionTextBox.Text = String.Empty
@@ -621,13 +619,11 @@ Public Class MainForm
     ''' Returns the row count, an index past the end, when no row matches, so no row is activated.
     ''' </summary>
     Private Function getLastEditedRow(ByVal TypeNo As String) As Integer
-        Dim index As Integer
         For Each row As UltraGridRow In BMSGrid.Rows
             ' TypeNo is a string column in the table built by UpdateDisplayFromDLL, so comparing
             ' against a string matches.
             If row.Cells("TypeNo").Value.Equals(TypeNo) Then
-                index = row.Index
-                Return index
+                Return row.Index
             End If
         Next
         Return BMSGrid.Rows.Count
@@ -835,7 +831,7 @@ Public Class MainForm
     Private Sub LogbackInSelection()
         ' pop up the login screen
         Dim strUserName As String = ""
-        Dim iFailReasonCode As New Integer
+        Dim iFailReasonCode As Integer
         Dim iLoginType As Integer = 0
         Dim iResult As Integer
         Dim ipAddress As String = SyriRia.RegEdit.GetSetting("HKEY_LOCAL_MACHINE\\Software\\ElviRa\\DbLogin", "ServerName", "localhost")
