@@ -9,10 +9,10 @@ Public Class HelpFile
 
     Public shared Sub GetHelp(ByVal ctrlParent As System.Windows.Forms.Control, ByVal topic As String, ByVal helpname As String, ByVal key As String)
 
-        Dim cps As String
-        cps = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonProgramFiles)
-        Dim fld As String
-        fld = System.IO.Path.Combine(cps, "ElviRa Shared\\" & "Help\\")
+        Dim commonFilesPath As String
+        commonFilesPath = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonProgramFiles)
+        Dim helpFolder As String
+        helpFolder = System.IO.Path.Combine(commonFilesPath, "ElviRa Shared\\" & "Help\\")
 
         ' F1 and mniHelp force elvira.chm and F2 forces helpfile.chm; any other key keeps the
         ' helpname passed in.
@@ -23,14 +23,13 @@ Public Class HelpFile
                 helpname = "helpfile"
         End Select
 
-        Dim Str As String 
-        Str = fld & helpname & ".chm"
+        Dim helpPath As String
+        helpPath = helpFolder & helpname & ".chm"
 
-        Dim excp As Exception
         ' Any exception from ShowHelp is discarded, so the caller never sees an error.
         Try
-            System.Windows.Forms.Help.ShowHelp(ctrlParent, Str, System.Windows.Forms.HelpNavigator.TopicId, topic)
-        Catch excp
+            System.Windows.Forms.Help.ShowHelp(ctrlParent, helpPath, System.Windows.Forms.HelpNavigator.TopicId, topic)
+        Catch
         End Try
     End Sub
 

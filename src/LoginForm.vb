@@ -5,22 +5,22 @@ Public Class LoginForm
 
     Private Sub OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK.Click
 
-        Dim LOGTIO_Result As Uinteger 'Unsigned 32bit value returned by LOGCON INTEGER * 4 LOGCON_Result
-        Dim LOGTIO_ErrorText As Integer  'Response buffer in text C.Char(b)  LOGTIO_ErrorText As Character 
+        Dim logonResult As UInteger
+        Dim failReason As Integer
 
 Try
     MainForm.userName = UsernameTextBox.text.Trim
 
-    MainForm.password = PasswordTextBox.Text.Trim ' Password; case sensitive empty string if no password Character(8)
-    LOGTIO_Result = DbArchive.Logon(MainForm.connection, UsernameTextBox.text.Trim, PasswordTextBox.Text.Trim, LOGTIO_ErrorText)
+    MainForm.password = PasswordTextBox.Text.Trim ' Case sensitive; empty when there is no password
+    logonResult = DbArchive.Logon(MainForm.connection, UsernameTextBox.text.Trim, PasswordTextBox.Text.Trim, failReason)
     ' Logon returns zero on failure; any other value is the session number kept in logonSID.
-    If LOGTIO_Result = 0 Then
+    If logonResult = 0 Then
         MsgBox(MessageFactory.GetString("ErrorLogin"))
         Exit Sub
     End If
     ' Saved only after a successful logon; LoginForm_Load reads this same key to prefill the name.
     SaveSetting("DbConsole", "Server", "Username", UsernameTextBox.text.Trim)
-    MainForm.logonSID = LOGTIO_Result
+    MainForm.logonSID = logonResult
     DialogResult = Windows.Forms.DialogResult.OK
     Me.Close()
 Catch ex As Exception
