@@ -12,7 +12,7 @@ Public Class HelpFile
         Dim commonFilesPath As String
         commonFilesPath = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonProgramFiles)
         Dim helpFolder As String
-        helpFolder = System.IO.Path.Combine(commonFilesPath, "ElviRa Shared\\" & "Help\\")
+        helpFolder = System.IO.Path.Combine(commonFilesPath, "ElviRa Shared\" & "Help\")
 
         ' F1 and mniHelp force elvira.chm and F2 forces helpfile.chm; any other key keeps the
         ' helpname passed in.

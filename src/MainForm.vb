@@ -13,11 +13,11 @@ Public Class MainForm
         Dim programsPath As String
         styleKey = Registry.CurrentUser.CreateSubKey("Styles")
         programsPath = System.Environment.GetFolderPath(Environment.SpecialFolder.CommonProgramFiles)
-        Dim stylePath As String = System.IO.Path.Combine(programsPath, "ElviRa Shared\\Styles")
+        Dim stylePath As String = System.IO.Path.Combine(programsPath, "ElviRa Shared\Styles")
         Dim styleName As String = "Current"
         ' Machine-wide settings override the built-in defaults, and the per-user key read next
         ' overrides both.
-        styleKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\\ElviRa\\Style")
+        styleKey = Registry.LocalMachine.OpenSubKey("SOFTWARE\ElviRa\Style")
         If styleKey IsNot Nothing Then
             ' GetValue falls back to the current value, so a missing entry keeps whatever the
             ' previous step chose.
@@ -25,7 +25,7 @@ Public Class MainForm
             styleName = styleKey.GetValue("Style", styleName).ToString()
             styleKey.Close()
         End If
-        styleKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\\ElviRa\\Style")
+        styleKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\ElviRa\Style")
         If styleKey IsNot Nothing Then
             stylePath = styleKey.GetValue("StylePath", stylePath).ToString()
             styleName = styleKey.GetValue("Style", styleName).ToString()
@@ -834,8 +834,8 @@ Public Class MainForm
         Dim iFailReasonCode As Integer
         Dim iLoginType As Integer = 0
         Dim iResult As Integer
-        Dim ipAddress As String = SyriRia.RegEdit.GetSetting("HKEY_LOCAL_MACHINE\\Software\\ElviRa\\DbLogin", "ServerName", "localhost")
-        Dim port As String = SyriRia.RegEdit.GetSetting("HKEY_LOCAL_MACHINE\\Software\\ElviRa\\DbLogin", "ServerPort", "32000")
+        Dim ipAddress As String = SyriRia.RegEdit.GetSetting("HKEY_LOCAL_MACHINE\Software\ElviRa\DbLogin", "ServerName", "localhost")
+        Dim port As String = SyriRia.RegEdit.GetSetting("HKEY_LOCAL_MACHINE\Software\ElviRa\DbLogin", "ServerPort", "32000")
         Me.UpdateStatus(MessageFactory.GetString("Authenticate_On") + " " + ipAddress + ":" + port)
         m_dblilogon.CurrLanguage = m_runningLanguage
         ' Result 0 is an error and 1 a cancel; -1 is fatal and closes the form; any other value is

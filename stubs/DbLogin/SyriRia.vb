@@ -19,12 +19,10 @@ Namespace SyriRia
             End Using
         End Sub
 
-        ''' <summary>Doubled backslashes name the same key as single ones.</summary>
         Private Shared Function OpenKey(ByVal keyPath As String, ByVal create As Boolean) As RegistryKey
-            Dim path As String = keyPath.Replace("\\", "\")
-            Dim pos As Integer = path.IndexOf("\"c)
-            Dim hive As RegistryKey = If(path.Substring(0, pos) = "HKEY_LOCAL_MACHINE", Registry.LocalMachine, Registry.CurrentUser)
-            Return If(create, hive.CreateSubKey(path.Substring(pos + 1)), hive.OpenSubKey(path.Substring(pos + 1)))
+            Dim pos As Integer = keyPath.IndexOf("\"c)
+            Dim hive As RegistryKey = If(keyPath.Substring(0, pos) = "HKEY_LOCAL_MACHINE", Registry.LocalMachine, Registry.CurrentUser)
+            Return If(create, hive.CreateSubKey(keyPath.Substring(pos + 1)), hive.OpenSubKey(keyPath.Substring(pos + 1)))
         End Function
     End Class
 
